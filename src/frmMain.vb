@@ -33,6 +33,7 @@ Public Class frmMain
         ' If NoLMHash is absent, CStr gives Nothing and the Equals call below throws, which the
         ' Catch treats as enabled.
         strGet = CStr(objCreateRegistry.GetValue("NoLMHash"))
+        objCreateRegistry.Close()
 
         Try
             ' The value is stored as the number 1, and CStr turns it into "1". Any other value
@@ -56,19 +57,30 @@ Public Class frmMain
     Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
 
         If blnLoaded = True Then
-            If Me.CheckBox1.Checked = True Then
-                Dim objCreateRegistry As Microsoft.Win32.RegistryKey
-                objCreateRegistry = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Lsa", True)
-                objCreateRegistry.SetValue("NoLMHash", 1)
-                Me.StatusBar1.Panels.Item(0).Text = "LMHash Disabled."
-            Else
-                Dim objCreateRegistry As Microsoft.Win32.RegistryKey
-                objCreateRegistry = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Lsa", True)
-                ' Unchecked means the value is removed rather than set to 0, matching how loading
-                ' reads a missing value. False means no error is raised if it is already gone.
-                objCreateRegistry.DeleteValue("NoLMHash", False)
-                Me.StatusBar1.Panels.Item(0).Text = "LMHash Enabled."
-            End If
+            Try
+                If Me.CheckBox1.Checked = True Then
+                    Dim objCreateRegistry As Microsoft.Win32.RegistryKey
+                    objCreateRegistry = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Lsa", True)
+                    objCreateRegistry.SetValue("NoLMHash", 1)
+                    objCreateRegistry.Close()
+                    Me.StatusBar1.Panels.Item(0).Text = "LMHash Disabled."
+                Else
+                    Dim objCreateRegistry As Microsoft.Win32.RegistryKey
+                    objCreateRegistry = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Lsa", True)
+                    ' Unchecked means the value is removed rather than set to 0, matching how loading
+                    ' reads a missing value. False means no error is raised if it is already gone.
+                    objCreateRegistry.DeleteValue("NoLMHash", False)
+                    objCreateRegistry.Close()
+                    Me.StatusBar1.Panels.Item(0).Text = "LMHash Enabled."
+                End If
+            Catch ex As Exception When TypeOf ex Is System.Security.SecurityException OrElse TypeOf ex Is UnauthorizedAccessException
+                ' Without administrator rights the key cannot be written, so the checkbox goes back to
+                ' the state that is still stored.
+                blnLoaded = False
+                Me.CheckBox1.Checked = Not Me.CheckBox1.Checked
+                blnLoaded = True
+                Me.StatusBar1.Panels.Item(0).Text = "Administrator rights are needed to change this setting."
+            End Try
         End If
 
     End Sub

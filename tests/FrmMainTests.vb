@@ -5,15 +5,17 @@
 Public Class FrmMainTests
     Implements IDisposable
 
-    Private Shared ReadOnly lsa As RegistryKey = OpenLsa()
     Private form As frmMain
 
-    Private Shared Function OpenLsa() As RegistryKey
-        ' Mono reads MONO_REGISTRY_PATH once, at the first registry call.
-        Dim store As String = Path.Combine(Path.GetTempPath(), "NoLMHash.Tests." & Process.GetCurrentProcess().Id)
-        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", store)
-        Return Registry.LocalMachine.CreateSubKey("SYSTEM\CurrentControlSet\Control\Lsa")
-    End Function
+    ' Opened anew each time: when frmMain closes its key, Mono drops every open handle to it.
+    Private Shared ReadOnly Property lsa As RegistryKey
+        Get
+            ' Mono reads MONO_REGISTRY_PATH once, at the first registry call.
+            Dim store As String = Path.Combine(Path.GetTempPath(), "NoLMHash.Tests." & Process.GetCurrentProcess().Id)
+            Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", store)
+            Return Registry.LocalMachine.CreateSubKey("SYSTEM\CurrentControlSet\Control\Lsa")
+        End Get
+    End Property
 
     Private Sub Start(value As Object)
         If value Is Nothing Then lsa.DeleteValue("NoLMHash", False) Else lsa.SetValue("NoLMHash", value)
@@ -64,6 +66,22 @@ Public Class FrmMainTests
         Assert.Equal(1, lsa.GetValue("NoLMHash"))
         Assert.Equal(RegistryValueKind.DWord, lsa.GetValueKind("NoLMHash"))
         Assert.Equal("LMHash Disabled.", Status)
+    End Sub
+
+    ' The tests run as root, whom no file right refuses, so this case ticks as the user nobody.
+    Private Declare Function seteuid Lib "libc" (ByVal euid As Integer) As Integer
+
+    <Fact>
+    Public Sub TickWithoutRightsShowsErrorAndUndoesTick()
+        Start(Nothing)
+        Assert.Equal(0, seteuid(65534))
+        Try
+            CheckBox.Checked = True
+        Finally
+            seteuid(0)
+        End Try
+        Assert.False(CheckBox.Checked)
+        Assert.Equal("Administrator rights are needed to change this setting.", Status)
     End Sub
 
     <Fact>
