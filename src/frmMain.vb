@@ -25,15 +25,15 @@ Public Class frmMain
 
         Me.txtInfo.Text = Me.txtInfo.Text + "The LM hash is relatively weak compared to the NT hash, and it is therefore prone to fast brute force attack. Therefore, you may want to prevent Windows from storing an LM hash of your password. This application performs the necessary registry change so that Windows only stores the stronger NT hash of your password."
 
-        Dim objCreateRegistry As Microsoft.Win32.RegistryKey
+        Dim objLsaKey As Microsoft.Win32.RegistryKey
         ' The key is opened read-only, so the status can be shown without write access.
-        objCreateRegistry = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Lsa", False)
+        objLsaKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Lsa", False)
 
         Dim strGet As String
         ' If NoLMHash is absent, CStr gives Nothing and the Equals call below throws, which the
         ' Catch treats as enabled.
-        strGet = CStr(objCreateRegistry.GetValue("NoLMHash"))
-        objCreateRegistry.Close()
+        strGet = CStr(objLsaKey.GetValue("NoLMHash"))
+        objLsaKey.Close()
 
         Try
             ' The value is stored as the number 1, and CStr turns it into "1". Any other value
@@ -59,18 +59,18 @@ Public Class frmMain
         If blnLoaded = True Then
             Try
                 If Me.CheckBox1.Checked = True Then
-                    Dim objCreateRegistry As Microsoft.Win32.RegistryKey
-                    objCreateRegistry = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Lsa", True)
-                    objCreateRegistry.SetValue("NoLMHash", 1)
-                    objCreateRegistry.Close()
+                    Dim objLsaKey As Microsoft.Win32.RegistryKey
+                    objLsaKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Lsa", True)
+                    objLsaKey.SetValue("NoLMHash", 1)
+                    objLsaKey.Close()
                     Me.StatusBar1.Panels.Item(0).Text = "LMHash Disabled."
                 Else
-                    Dim objCreateRegistry As Microsoft.Win32.RegistryKey
-                    objCreateRegistry = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Lsa", True)
+                    Dim objLsaKey As Microsoft.Win32.RegistryKey
+                    objLsaKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Lsa", True)
                     ' Unchecked means the value is removed rather than set to 0, matching how loading
                     ' reads a missing value. False means no error is raised if it is already gone.
-                    objCreateRegistry.DeleteValue("NoLMHash", False)
-                    objCreateRegistry.Close()
+                    objLsaKey.DeleteValue("NoLMHash", False)
+                    objLsaKey.Close()
                     Me.StatusBar1.Panels.Item(0).Text = "LMHash Enabled."
                 End If
             Catch ex As Exception When TypeOf ex Is System.Security.SecurityException OrElse TypeOf ex Is UnauthorizedAccessException
